@@ -1,4 +1,3 @@
-Imports MKDRAW = UserDefault.MKDRAW
 Imports UserDefault
 
 Module WinMain
