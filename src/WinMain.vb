@@ -18,9 +18,9 @@ Module WinMain
         MYUSER.MYMK2DMUSIK.SpieleMID()
         Dim MyESC As Boolean
         Do
-            ' Code 27 is Escape; the loop tests the flag only at the end, so one more frame is
+            ' The loop tests the flag only at the end, so one more frame is
             ' drawn first.
-            If MYUSER.GetKeyAsci = 27 Then
+            If MYUSER.GetKeyAsci = Keys.Escape Then
                 MyESC = True
             End If
             MYUSER.MYMK2DDRAW.BeginSynchronisation()
